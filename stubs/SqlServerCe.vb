@@ -89,11 +89,10 @@ Namespace System.Data.SqlServerCe
     Public Class SqlCeParameter
         Inherits SqliteParameter
 
-        ' SQLite keeps each value in the column's own type, so the SQL Server type, precision and
-        ' scale have nothing to hand on to.
+        ' SQLite keeps each value whole, in the column's own type, so the SQL Server type, size,
+        ' precision and scale have nothing to hand on to.
         Public Sub New(ByVal parameterName As String, ByVal dbType As SqlDbType, ByVal size As Integer, ByVal direction As ParameterDirection, ByVal isNullable As Boolean, ByVal precision As Byte, ByVal scale As Byte, ByVal sourceColumn As String, ByVal sourceVersion As DataRowVersion, ByVal value As Object)
             Me.ParameterName = parameterName
-            Me.Size = size
             Me.Direction = direction
             Me.IsNullable = isNullable
             Me.SourceColumn = sourceColumn
