@@ -93,4 +93,25 @@ Friend Module Hilfe
         Dim t As KasseDataSet.BuchungDataTable = New KasseDataSetTableAdapters.BuchungTableAdapter().GetData()
         Return t.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).OrderBy(Function(s) s).ToList()
     End Function
+
+    ' Runs a print job, answers the print dialog with OK and returns the lines of the page that the
+    ' PDF printer wrote (pdftotext -layout), trimmed, with runs of spaces made one.
+    Friend Function Drucke(ByVal Auftrag As Action) As List(Of String)
+        Dim Ordner As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Dim Vorher As String() = If(Directory.Exists(Ordner), Directory.GetFiles(Ordner), New String() {})
+        Antworte("OK")
+        Auftrag()
+        For i As Integer = 1 To 300
+            Threading.Thread.Sleep(100)
+            Dim Datei As String = If(Directory.Exists(Ordner), Directory.GetFiles(Ordner, "*.pdf").Except(Vorher).FirstOrDefault(), Nothing)
+            If Datei Is Nothing Then Continue For
+            Dim p As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & Datei & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True, .StandardOutputEncoding = System.Text.Encoding.UTF8})
+            Dim Text As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            If p.ExitCode = 0 AndAlso Text.Trim() <> "" Then
+                Return Text.Split({vbLf}, StringSplitOptions.None).Select(Function(z) System.Text.RegularExpressions.Regex.Replace(z.Trim(), " +", " ")).Where(Function(z) z <> "").ToList()
+            End If
+        Next
+        Throw New TimeoutException("No page from the PDF printer in " & Ordner)
+    End Function
 End Module

@@ -1,0 +1,76 @@
+''' <summary>
+''' The print jobs (J11 to J13) as the forms wire them: print dialog, OK, and the page that the
+''' PDF printer (CUPS with cups-pdf) wrote, read back with pdftotext. The licence check stays, so
+''' Auszug and FStat are opened directly.
+''' </summary>
+Public Class DruckTests
+
+    ' Two bookings of the previous month and two of this one, as the print tests start.
+    Private Function MitBuchungen() As Form1
+        Dim f As Form1 = Neu("Muster AG;Filiale Bern;")
+        Dim Vm As String = Format(Now.AddMonths(-1), "MMyy")
+        Buche(f, "05" & Vm, "Meier", "Miete", "1'250.50", Konto:="1000")
+        Buche(f, "20" & Vm, "Post", "Porto", "20.30", Aus:=True, Konto:="1000")
+        Buche(f, "03" & MMyy, "Kunde", "Verkauf", "100", Beleg:="17", Konto:="1000")
+        Buche(f, "04" & MMyy, "Kiosk", "Zeitung", "3.50", Aus:=True, Konto:="2000")
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub J11_Quittung_DrucktDieGewaehlteBuchung()
+        Dim f As Form1 = MitBuchungen()
+        f.lv.Items(1).Selected = True
+
+        Assert.Equal({"Muster AG", "Filiale Bern", "Quittung", "für Verkauf", "den Betrag von Fr. 100.00",
+                      "dankend erhalten von: Kunde", "Datum: 03" & Monat, "Unterschrift:"},
+                     Drucke(Sub() f.QuittungToolStripMenuItem.PerformClick()))
+    End Sub
+
+    <Fact>
+    Public Sub J12_Auszug_DrucktKassenrapportMitSaldovortrag()
+        MitBuchungen()
+        Dim a As Auszug = My.Forms.Auszug
+        a.Show()
+        Dim Vm As Date = Now.AddMonths(-1)
+        Assert.Equal({"01" & Format(Vm, ".MM.yyyy"), CStr(DateSerial(Vm.Year, Vm.Month + 1, 0))}, {a.tbVom.Text, a.tbBis.Text})
+        a.rbAM.Checked = True
+        Assert.Equal("01" & Monat, a.tbVom.Text)
+        Tippe(a.tbBis, "03" & MMyy)
+
+        Dim Seite As List(Of String) = Drucke(Sub() a.btDrucken.PerformClick())
+        Assert.Equal("Muster AG Kassenrapport Datum: " & FormatDateTime(Now, DateFormat.ShortDate), Seite(0))
+        Assert.Equal({"Filiale Bern", "Datum Text Beleg Konto Ein Aus Saldo", "Saldovortrag 1'230.20",
+                      "03" & Monat & " Kunde Verkauf 17 1000 100.00 1'330.20"}, Seite.Skip(1))
+    End Sub
+
+    <Fact>
+    Public Sub J13_Statistik_DrucktGefilterteZeilenUndTotale()
+        MitBuchungen()
+        Dim s As FStat = My.Forms.FStat
+        s.Show()
+        s.tbvKonto.Text = "1000"
+        s.tbbKonto.Text = "1000"
+
+        Dim Seite As List(Of String) = Drucke(Sub() s.btDrucken.PerformClick())
+        Dim Vm As String = Format(Now.AddMonths(-1), ".MM.yyyy")
+        Assert.Equal({"Muster AG Statistik Datum: " & FormatDateTime(Now, DateFormat.ShortDate), "Filiale Bern",
+                      "Datum Text Beleg Konto Ein Aus Saldo",
+                      "05" & Vm & " Meier Miete 1000 1'250.50 1'250.50",
+                      "20" & Vm & " Post Porto 1000 20.30 1'230.20",
+                      "03" & Monat & " Kunde Verkauf 17 1000 100.00 1'330.20",
+                      "1'350.50 20.30"}, Seite)
+    End Sub
+
+    <Fact>
+    Public Sub Auszug_AbbrechenImDruckdialogUndImFormular()
+        MitBuchungen()
+        Dim a As Auszug = My.Forms.Auszug
+        a.Show()
+        Antworte("Cancel")
+        a.btDrucken.PerformClick()
+        Assert.Equal(1, Gesehen.Count)
+        Assert.False(a.IsDisposed)
+        a.btAbbruch.PerformClick()
+        Assert.True(a.IsDisposed)
+    End Sub
+End Class
