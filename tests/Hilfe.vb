@@ -49,11 +49,10 @@ Friend Module Hilfe
                 Gesehen.Add(If(Meldung Is Nothing, f.Text, CStr(Meldung.GetValue(f))))
                 If a = "Cancel" Then
                     f.DialogResult = DialogResult.Cancel
-                ElseIf a <> "OK" Then
-                    f.Controls.OfType(Of TextBox)().First().Text = a
+                Else
+                    If a <> "OK" Then f.Controls.OfType(Of TextBox)().First().Text = a
+                    If f.AcceptButton IsNot Nothing Then f.AcceptButton.PerformClick() Else f.DialogResult = DialogResult.OK
                 End If
-                If a = "Cancel" Then Exit For
-                If f.AcceptButton IsNot Nothing Then f.AcceptButton.PerformClick() Else f.DialogResult = DialogResult.OK
                 Exit For
             End If
         Next
