@@ -239,7 +239,7 @@ Public Class FStat
                 If tbbBetrag.Text = "" And rdr.GetValue(6) >= tbvBetrag.Text Then
                     w6 = True
                 End If
-                If rdr.GetValue(0) >= wDatumV And rdr.GetValue(0) <= wDatumB Then
+                If rdr.GetValue(0) >= wDatumV And Microsoft.VisualBasic.Left(rdr.GetValue(0), 8) <= wDatumB Then
                     w1 = True
                 End If
                 If rdr.GetValue(2) >= tbvWer.Text And rdr.GetValue(2) <= tbbWer.Text Then
@@ -466,7 +466,7 @@ Public Class FStat
                 If tbbBetrag.Text = "" And rdr.GetValue(6) >= tbvBetrag.Text Then
                     w6 = True
                 End If
-                If rdr.GetValue(0) >= wDatumV And rdr.GetValue(0) <= wDatumB Then
+                If rdr.GetValue(0) >= wDatumV And Microsoft.VisualBasic.Left(rdr.GetValue(0), 8) <= wDatumB Then
                     w1 = True
                 End If
                 If rdr.GetValue(2) >= tbvWer.Text And rdr.GetValue(2) <= tbbWer.Text Then

@@ -50,6 +50,7 @@ Public Class DruckTests
         s.Show()
         s.tbvKonto.Text = "1000"
         s.tbbKonto.Text = "1000"
+        s.tbbDatum.Text = "03" & Monat ' Kunde on the bis day itself counts.
 
         Dim Seite As List(Of String) = Drucke(Sub() s.btDrucken.PerformClick())
         Dim Vm As String = Format(Now.AddMonths(-1), ".MM.yyyy")

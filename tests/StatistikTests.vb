@@ -31,7 +31,10 @@ Public Class StatistikTests
     Public Sub J14_Excel_SchreibtKopfGefilterteZeilenUndTotal()
         Dim s As FStat = Statistik()
         s.tbvKonto.Text = "1000"
-        s.tbbKonto.Text = "1000"
+        s.tbbKonto.Text = "2000"
+        ' The bis day itself counts; Kleiner on the 12th stays out by its date alone.
+        s.tbvDatum.Text = "10" & Monat
+        s.tbbDatum.Text = "11" & Monat
 
         Assert.Equal({"A1 = Muster AG", "A2 = Filiale Bern", "C1 = Statistik", "G1 = Datum:", "H1 = " & FormatDateTime(Now, DateFormat.ShortDate),
                       "A4 = Datum", "B4 = Wer", "C4 = Was", "D4 = Beleg", "E4 = Konto", "F4 = Ein", "G4 = Aus", "H4 = Saldo",
