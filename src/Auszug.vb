@@ -10,6 +10,8 @@ Public Class Auszug
     Dim Vrb As New SqlCeConnection(SQLDB)
     Dim Bf As SqlCeCommand = Vrb.CreateCommand
     Dim rdr As SqlServerCe.SqlCeDataReader
+    ' Key of the last row printed on an earlier page of the same print job.
+    Dim wLetzterKey As String = ""
 
 
     Private Sub Auszug_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -72,7 +74,9 @@ Public Class Auszug
     End Sub
 
     Private Sub btDrucken_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btDrucken.Click
-
+        ' Enter reaches this button without leaving a date box, so both are formatted here too.
+        TextBox1_TextChanged(tbVom, e)
+        TextBox2_TextChanged(tbBis, e)
 
         ' Cancel prints nothing. Otherwise the chosen printer is copied to pd1.
         If Drucker.ShowDialog = Windows.Forms.DialogResult.Cancel Then
@@ -80,6 +84,7 @@ Public Class Auszug
             pd1.PrinterSettings.PrinterName = Drucker.PrinterSettings.PrinterName
 
             pd1.DocumentName = "Kassenrapport"
+            wLetzterKey = ""
 
             pd1.Print()
 
@@ -224,9 +229,10 @@ Public Class Auszug
             If rdr.GetValue(0) >= DateFrom And i = 0 Then
                 i = 1
             End If
-            ' OldBname is only ever "", so this block runs just once. It runs before the first
-            ' in-range amount is added, so SaldoValue holds the sum of all earlier bookings.
-            If i = 1 And OldBname = "" Then
+            ' OldBname is only ever "", so this block runs just once, on the first page. It runs
+            ' before the first in-range amount is added, so SaldoValue holds the sum of all earlier
+            ' bookings.
+            If i = 1 And OldBname = "" And wLetzterKey = "" Then
 
 
                 textLine = textLine + 1
@@ -261,12 +267,18 @@ Public Class Auszug
             End If
 
             ' Only the first eight characters, the YYYYMMDD part, are compared, so both ends of
-            ' the range are inclusive.
+            ' the range are inclusive. Rows printed on an earlier page are skipped.
             If Microsoft.VisualBasic.Left(rdr.GetValue(0), 8) >= DateFrom Then
-                If Microsoft.VisualBasic.Left(rdr.GetValue(0), 8) <= DateUntil Then
+                If Microsoft.VisualBasic.Left(rdr.GetValue(0), 8) <= DateUntil And rdr.GetValue(0) > wLetzterKey Then
 
                     textLine = textLine + 1
                     TopLine = topMargin + textLine * (fText.GetHeight(ev.Graphics) + 2)
+                    ' A row that does not fit above the bottom margin starts the next page.
+                    If TopLine + fText.GetHeight(ev.Graphics) > marginBounds.Bottom Then
+                        wName = rdr.GetValue(0)
+                        Exit While
+                    End If
+                    wLetzterKey = rdr.GetValue(0)
 
 
                     ev.Graphics.DrawString(rdr.GetValue(1), fText, Brushes.Black, leftMargin, TopLine)
@@ -297,18 +309,26 @@ Public Class Auszug
             End If
 
         End While
+        rdr.Close()
+        For Each g As IDisposable In New IDisposable() {fNormal, fText, fontBold, fHead, fHeadBold, fontTitle, fontItalic, Bpen}
+            g.Dispose()
+        Next
 
-        ' wName stays Nothing here, so HasMorePages is always False and everything is drawn on
-        ' this single page.
+        ' wName holds the first row that did not fit, so another page follows.
         If Not wName Is Nothing Then
             ev.HasMorePages = True
         Else
             ev.HasMorePages = False
         End If
-        ' The form closes once the page has been handed to the printer.
-        Me.Close()
+        ' The form closes once the last page has been handed to the printer.
+        If Not ev.HasMorePages Then Me.Close()
 
 
+    End Sub
+
+    Private Sub Auszug_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        ' The connection opened for printing is let go with the form.
+        Vrb.Close()
     End Sub
 
     ''' <summary>

@@ -11,6 +11,8 @@ Public Class FStat
     Dim Vrb As New SqlCeConnection(SQLDB)
     Dim Bf As SqlCeCommand = Vrb.CreateCommand()
     Dim rdr As SqlCeDataReader
+    ' Key of the last row printed on an earlier page of the same print job.
+    Dim wLetzterKey As String = ""
 
     Dim wKey As String = ""
     Dim wLicOK As Boolean = True
@@ -103,12 +105,17 @@ Public Class FStat
     Private Sub btAbbrechen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAbbrechen.Click
         Me.Close()
     End Sub
+    Private Sub FStat_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        ' The connection opened on load is let go with the form.
+        Vrb.Close()
+    End Sub
     Private Sub btDrucken_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btDrucken.Click
         If Drucker.ShowDialog = Windows.Forms.DialogResult.Cancel Then
             Exit Sub
         End If
         pd1.PrinterSettings.PrinterName = Drucker.PrinterSettings.PrinterName
         pd1.DocumentName = "Statistik"
+        wLetzterKey = ""
         pd1.Print()
     End Sub
     Private Sub pd1_PrintPage(ByVal sender As System.Object, ByVal ev As System.Drawing.Printing.PrintPageEventArgs) Handles pd1.PrintPage
@@ -236,7 +243,7 @@ Public Class FStat
                 If tbbKonto.Text = "" And rdr.GetValue(5) >= tbvKonto.Text Then
                     w5 = True
                 End If
-                If tbbBetrag.Text = "" And rdr.GetValue(6) >= tbvBetrag.Text Then
+                If tbbBetrag.Text = "" And (Val(rdr.GetValue(6)) >= Val(Replace(tbvBetrag.Text, ",", ".")) Or tbvBetrag.Text = "") Then
                     w6 = True
                 End If
                 If rdr.GetValue(0) >= wDatumV And Microsoft.VisualBasic.Left(rdr.GetValue(0), 8) <= wDatumB Then
@@ -254,7 +261,7 @@ Public Class FStat
                 If rdr.GetValue(5) >= tbvKonto.Text And rdr.GetValue(5) <= tbbKonto.Text Then
                     w5 = True
                 End If
-                If Val(rdr.GetValue(6)) >= Val(tbvBetrag.Text) And Val(rdr.GetValue(6)) <= Val(tbbBetrag.Text) Then
+                If Val(rdr.GetValue(6)) >= Val(Replace(tbvBetrag.Text, ",", ".")) And Val(rdr.GetValue(6)) <= Val(Replace(tbbBetrag.Text, ",", ".")) Then
                     w6 = True
                 End If
             End If
@@ -277,7 +284,7 @@ Public Class FStat
                 If InStr(rdr.GetValue(5), tbvKonto.Text) > 0 Or tbvKonto.Text = "" Then
                     w5 = True
                 End If
-                If Val(rdr.GetValue(6)) = Val(tbvBetrag.Text) Or tbvBetrag.Text = "" Then
+                If Val(rdr.GetValue(6)) = Val(Replace(tbvBetrag.Text, ",", ".")) Or tbvBetrag.Text = "" Then
                     w6 = True
                 End If
             End If
@@ -304,8 +311,17 @@ Public Class FStat
                     wEin = 0
                     wAus = rdr.GetValue(6)
                 End If
+                ' Rows printed on an earlier page count for the balance and the totals only.
+                If rdr.GetValue(0) <= wLetzterKey Then Continue Do
                 i += 1
                 YCount = tMargin + i * (fontText.GetHeight(ev.Graphics) + 2)
+                ' A row that leaves no room for the totals line above the bottom margin starts the
+                ' next page.
+                If YCount + 2 * (fontText.GetHeight(ev.Graphics) + 2) > ev.MarginBounds.Bottom Then
+                    q = rdr.GetValue(0)
+                    Exit Do
+                End If
+                wLetzterKey = rdr.GetValue(0)
                 ev.Graphics.DrawString(rdr.GetValue(1), fontText, Brushes.Black, lMargin, YCount)
                 ev.Graphics.DrawString(rdr.GetValue(2) & " " & rdr.GetValue(3), fontText, Brushes.Black, posX, YCount)
 
@@ -331,26 +347,31 @@ Public Class FStat
                 ev.Graphics.DrawString(Format(wSaldo, "#,##0.00"), fontText, Brushes.Black, (rechts - txtWidth), YCount)
             End If
         Loop
-        ' The totals line follows the last row, under the Ein and Aus columns.
-        i += 1
-        YCount = tMargin + i * (fontText.GetHeight(ev.Graphics) + 2)
-        swidth = ev.Graphics.MeasureString(Format(wSEin, "#,##0.00"), fontText)
-        txtWidth = swidth.Width
-        ev.Graphics.DrawString(Format(wSEin, "#,##0.00"), fontText, Brushes.Black, (haben - txtWidth), YCount)
+        rdr.Close()
+        ' The totals line follows the last row, under the Ein and Aus columns, on the last page.
+        If q Is Nothing Then
+            i += 1
+            YCount = tMargin + i * (fontText.GetHeight(ev.Graphics) + 2)
+            swidth = ev.Graphics.MeasureString(Format(wSEin, "#,##0.00"), fontText)
+            txtWidth = swidth.Width
+            ev.Graphics.DrawString(Format(wSEin, "#,##0.00"), fontText, Brushes.Black, (haben - txtWidth), YCount)
 
-        swidth = ev.Graphics.MeasureString(Format(wSAus, "#,##0.00"), fontText)
-        txtWidth = swidth.Width
-        ev.Graphics.DrawString(Format(wSAus, "#,##0.00"), fontText, Brushes.Black, (saldo - txtWidth), YCount)
+            swidth = ev.Graphics.MeasureString(Format(wSAus, "#,##0.00"), fontText)
+            txtWidth = swidth.Width
+            ev.Graphics.DrawString(Format(wSAus, "#,##0.00"), fontText, Brushes.Black, (saldo - txtWidth), YCount)
+        End If
+        For Each g As IDisposable In New IDisposable() {smallFont, fontText, fontTextFett, midFont, midFontFett, titleFont, fontSub, p}
+            g.Dispose()
+        Next
 
-        ' q is never assigned, so HasMorePages is always False and the whole result is drawn on
-        ' one page.
+        ' q holds the first row that did not fit, so another page follows.
         If Not q Is Nothing Then
             ev.HasMorePages = True
         Else
             ev.HasMorePages = False
         End If
         ' The form closes after one print run.
-        Me.Close()
+        If Not ev.HasMorePages Then Me.Close()
     End Sub
 
     ''' <summary>
@@ -463,7 +484,7 @@ Public Class FStat
                 If tbbKonto.Text = "" And rdr.GetValue(5) >= tbvKonto.Text Then
                     w5 = True
                 End If
-                If tbbBetrag.Text = "" And rdr.GetValue(6) >= tbvBetrag.Text Then
+                If tbbBetrag.Text = "" And (Val(rdr.GetValue(6)) >= Val(Replace(tbvBetrag.Text, ",", ".")) Or tbvBetrag.Text = "") Then
                     w6 = True
                 End If
                 If rdr.GetValue(0) >= wDatumV And Microsoft.VisualBasic.Left(rdr.GetValue(0), 8) <= wDatumB Then
@@ -481,7 +502,7 @@ Public Class FStat
                 If rdr.GetValue(5) >= tbvKonto.Text And rdr.GetValue(5) <= tbbKonto.Text Then
                     w5 = True
                 End If
-                If Val(rdr.GetValue(6)) >= Val(tbvBetrag.Text) And Val(rdr.GetValue(6)) <= Val(tbbBetrag.Text) Then
+                If Val(rdr.GetValue(6)) >= Val(Replace(tbvBetrag.Text, ",", ".")) And Val(rdr.GetValue(6)) <= Val(Replace(tbbBetrag.Text, ",", ".")) Then
                     w6 = True
                 End If
             End If
@@ -501,7 +522,7 @@ Public Class FStat
                 If InStr(rdr.GetValue(5), tbvKonto.Text) > 0 Or tbvKonto.Text = "" Then
                     w5 = True
                 End If
-                If Val(rdr.GetValue(6)) = Val(tbvBetrag.Text) Or tbvBetrag.Text = "" Then
+                If Val(rdr.GetValue(6)) = Val(Replace(tbvBetrag.Text, ",", ".")) Or tbvBetrag.Text = "" Then
                     w6 = True
                 End If
             End If
@@ -545,6 +566,7 @@ Public Class FStat
                 iRow = iRow + 1
             End If
         Loop
+        rdr.Close()
         ' Leaves one blank row before the totals. Example: three matches fill rows 5 to 7, iRow
         ' ends at 8, and the totals land in row 9 with SUM(F5:F8). With no matches the totals land
         ' in row 6 and sum the empty F5.

@@ -320,7 +320,7 @@ Partial Class Form1
         'StatistikToolStripMenuItem
         '
         Me.StatistikToolStripMenuItem.Name = "StatistikToolStripMenuItem"
-        Me.StatistikToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.S), System.Windows.Forms.Keys)
+        Me.StatistikToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.T), System.Windows.Forms.Keys)
         Me.StatistikToolStripMenuItem.Size = New System.Drawing.Size(167, 22)
         Me.StatistikToolStripMenuItem.Text = "&Statistik"
         '

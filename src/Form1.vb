@@ -97,7 +97,9 @@ Public Class Form1
                 Bf.Parameters.AddWithValue("@BKey", tDatum + Format(x, "00000"))
                 rdr = Bf.ExecuteReader()        ' Suchen
                 If rdr.Read() = False Then Exit Do                  ' bis kein Datensatz gefunden
+                rdr.Close()
             Loop                                                    ' Ende
+            rdr.Close()
             tKey = tDatum + Format(x, "00000")                      ' freier Key gefunden
             Bf.Parameters.Clear()
             Bf.CommandText = "Select * from Buchung where BKey = @BKey"
@@ -149,6 +151,7 @@ Public Class Form1
                 Bf.Parameters.AddWithValue("@Konto", tbKonto.Text)
                 Bf.Parameters.AddWithValue("@Betrag", Replace(tbBetrag.Text, "'", ""))
             End If
+            rdr.Close()
             Bf.ExecuteNonQuery()
 
             ' Daten eintragen
@@ -250,6 +253,7 @@ Public Class Form1
             End If
 
         Loop
+        rdr.Close()
 
         ' With no entry on or after the start date, a single carry-forward row shows the total of
         ' all records.
@@ -291,6 +295,7 @@ Public Class Form1
     Private Sub lv_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lv.SelectedIndexChanged
 
         If lv.SelectedItems.Count = 0 Then
+            wKey = ""                                                           ' keine Buchung gewählt
             tbDatum.Text = FormatDateTime(Now, DateFormat.ShortDate)            ' Datum Feld
             tbWer.Text = ""
             tbWas.Text = ""
@@ -320,6 +325,7 @@ Public Class Form1
                 If rdr.GetValue(7) = "Ein" Then rbEin.Checked = True
                 If rdr.GetValue(7) = "Aus" Then rbAus.Checked = True
             End If
+            rdr.Close()
 
         End If
         KopierenToolStripMenuItem.Enabled = True
@@ -346,6 +352,7 @@ Public Class Form1
             Bf.Parameters.AddWithValue("@BKey", wKey)
             Bf.ExecuteNonQuery()
         End If
+        rdr.Close()
         ' felder löschen
         wKey = "" 'Nicht mehr lookup
         tbWer.Text = ""
@@ -508,12 +515,14 @@ Public Class Form1
         ev.Graphics.DrawString("Datum: " + tbDatum.Text, fnt, Brushes.Black, marginLeft, 300)
         ev.Graphics.DrawString("Unterschrift: ", fnt, Brushes.Black, marginLeft, 350)
         ev.Graphics.DrawLine(Pens.Black, 140, 365, 400, 365)
+        For Each g As IDisposable In New IDisposable() {setfont, fnt, fontbold, fnt2, fontbold2, fontbold3, fontita, Pen}
+            g.Dispose()
+        Next
         If Not (lines Is Nothing) Then ' if more lines print another page
             ev.HasMorePages = True
         Else
             ev.HasMorePages = False
         End If
-        Me.Close()
     End Sub
 
     Private Sub StatistikToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StatistikToolStripMenuItem.Click
@@ -526,7 +535,9 @@ Public Class Form1
 
     ' neue Anzeige
     Private Sub Label7_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label7.DoubleClick, Label7.MouseClick
-        ' Month and Year convert the text to a date, so tbAnzeigeab must hold a valid date.
+        ' Month and Year convert the text to a date. An empty field, left by an invalid date, counts
+        ' as today, as on leaving it.
+        If tbAnzeigeab.Text = "" Then tbAnzeigeab.Text = FormatDateTime(Now, DateFormat.ShortDate)
         Dim wM As Integer = Month(tbAnzeigeab.Text)
         Dim wY As Integer = Year(tbAnzeigeab.Text)
         ' A left click steps back one month, and January wraps to December of the previous year.
@@ -598,6 +609,7 @@ Tryagain:                                                ' scrollback
                 Bf.ExecuteNonQuery()
             End If
         End While
+        rdr.Close()
 
         ' Saldovortrag Record verbuchen
         Bf.Parameters.Clear()

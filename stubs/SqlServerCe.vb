@@ -84,6 +84,11 @@ Namespace System.Data.SqlServerCe
         Public Function GetValue(ByVal i As Integer) As Object
             Return Zeilen(Zeile)(i)
         End Function
+
+        ' A closed reader lets its rows go.
+        Public Sub Close()
+            Zeilen.Clear()
+        End Sub
     End Class
 
     Public Class SqlCeParameter

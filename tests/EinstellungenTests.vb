@@ -31,6 +31,12 @@ Public Class EinstellungenTests
 
         Dim Bezug As String = " nur mit gültigem Lizenzcode erstellbar." & vbCrLf & vbCrLf & "Diesen erhalten Sie von info@vendor.example"
         Assert.Equal({"Auszug" & Bezug, "Statistik" & Bezug}, Gesehen)
+
+        ' Ctrl+T is Statistik's own key; Ctrl+S stays with "speichern".
+        Antworte("OK", "OK")
+        Taste(f, Keys.Control Or Keys.T)
+        Taste(f, Keys.Control Or Keys.S)
+        Assert.Equal({"Statistik" & Bezug, "Bitte «Wer» oder «Was» erfassen"}, Gesehen.Skip(2))
         Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(x) TypeOf x Is Auszug OrElse TypeOf x Is FStat)
     End Sub
 End Class

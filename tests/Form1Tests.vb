@@ -65,6 +65,10 @@ Public Class Form1Tests
         Dim Nm As String = "01" & Format(Now.AddMonths(1), ".MM.yyyy")
         Assert.Equal({Nm & "|Saldovortrag|||||120.00|"}, Zeilen(f))
 
+        Tippe(f.tbAnzeigeab, "321226")
+        Löse(f.Label7, "MouseClick", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Assert.Equal("01" & Format(Now.AddMonths(-1), ".MM.yyyy"), f.tbAnzeigeab.Text)
+
         Löse(f.Label7, "DoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
         Assert.Equal("01" & Monat, f.tbAnzeigeab.Text)
         Assert.Equal(2, f.lv.Items.Count)
@@ -85,6 +89,12 @@ Public Class Form1Tests
         Dim Tag As String = Format(Now, "yyyyMM")
         Assert.Equal({Tag & "1100000|11" & Monat & "|Post|Porto|||2|Aus",
                       Tag & "1400000|14" & Monat & "|Meier|Miete|3|1000|15|Ein"}, Tabelle())
+
+        ' A row chosen and let go again: the next booking is a new one.
+        f.lv.Items(0).Selected = True
+        f.lv.Items(0).Selected = False
+        Buche(f, "15" & MMyy, "Kiosk", "", "1")
+        Assert.Equal(3, Tabelle().Count)
     End Sub
 
     <Fact>

@@ -64,6 +64,11 @@ Friend Module Hilfe
         c.GetType().GetMethod("On" & Ereignis, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {If(e, EventArgs.Empty)})
     End Sub
 
+    ' Presses keys on a form, as its menu shortcuts get them, e.g. Taste(f, Keys.Control Or Keys.S).
+    Friend Sub Taste(ByVal f As Form, ByVal Tasten As Keys)
+        f.GetType().GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {Message.Create(f.Handle, &H100, IntPtr.Zero, IntPtr.Zero), Tasten})
+    End Sub
+
     ' Types into a field and leaves it.
     Friend Sub Tippe(ByVal tb As TextBox, ByVal Text As String)
         tb.Text = Text

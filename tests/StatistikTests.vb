@@ -59,4 +59,17 @@ Public Class StatistikTests
         Assert.Equal({"B5 = Meier", "B6 = Kleiner"}, Zeilen.Where(Function(z) z.StartsWith("B") AndAlso Not z.StartsWith("B4")).ToArray())
         Assert.Contains("H6 = 1255.5", Zeilen)
     End Sub
+
+    <Fact>
+    Public Sub Betrag_MitDezimalkommaUndNurVon_VergleichtDenWert()
+        Dim s As FStat = Statistik()
+        s.tbvBetrag.Text = "20,30"
+        Assert.Equal({"B5 = Meier", "B6 = Post"}, Excel(s).Where(Function(z) z.StartsWith("B") AndAlso Not z.StartsWith("B4")).ToArray())
+
+        s = My.Forms.FStat
+        s.Show()
+        Löse(s.Label2, "Click")
+        s.tbvBetrag.Text = "20,30"
+        Assert.Equal({"B5 = Post"}, Excel(s).Where(Function(z) z.StartsWith("B") AndAlso Not z.StartsWith("B4")).ToArray())
+    End Sub
 End Class
