@@ -97,8 +97,9 @@ Public Class Auszug
     Private Sub pd1_PrintPage(ByVal sender As Object, ByVal ev As System.Drawing.Printing.PrintPageEventArgs) Handles pd1.PrintPage
         ' Mono's libgdiplus draws printed text at positions in points, not in 1/100 inch, so the
         ' right-hand columns fell off the page. Scaled by 0.72 the text lands as on Windows, in
-        ' smaller type; the rule under the header then sits higher and shorter.
-        If Type.GetType("Mono.Runtime") IsNot Nothing Then ev.Graphics.ScaleTransform(0.72F, 0.72F)
+        ' smaller type; the rule under the header then sits higher and shorter. Mono hands the
+        ' next page the same Graphics, so the scale is set anew rather than added.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then ev.Graphics.ResetTransform() : ev.Graphics.ScaleTransform(0.72F, 0.72F)
         Dim fontTitle As Font
         Dim fontBold As Font
         Dim fontItalic As Font
