@@ -24,14 +24,14 @@ Public Class Auszug
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAbbruch.Click
+    Private Sub btAbbruch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAbbruch.Click
         Me.Close()
 
     End Sub
 
-    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbVom.Leave
+    Private Sub tbVom_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbVom.Leave
 
-        Dim OuptutDate As Date
+        Dim OutputDate As Date
         ' Six digits without dots, such as DDMMYY, get dots inserted before parsing.
         If InStr(tbVom.Text, ".") = 0 And Len(tbVom.Text) = 6 Then
             tbVom.Text = Microsoft.VisualBasic.Left(tbVom.Text, 2) & "." & Mid(tbVom.Text, 3, 2) & "." & Microsoft.VisualBasic.Right(tbVom.Text, 2)
@@ -39,7 +39,7 @@ Public Class Auszug
 
         tbVom.BackColor = Color.White
         ' Unparseable input is cleared and marked red, and focus goes back to the box.
-        If Not (Date.TryParse(tbVom.Text, OuptutDate)) Then
+        If Not (Date.TryParse(tbVom.Text, OutputDate)) Then
 
             tbVom.Text = ""
             tbVom.BackColor = Color.Red
@@ -54,14 +54,14 @@ Public Class Auszug
 
     End Sub
 
-    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbBis.Leave
-        Dim OuptutDate As Date
+    Private Sub tbBis_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbBis.Leave
+        Dim OutputDate As Date
         If InStr(tbBis.Text, ".") = 0 And Len(tbBis.Text) = 6 Then
             tbBis.Text = Microsoft.VisualBasic.Left(tbBis.Text, 2) & "." & Mid(tbBis.Text, 3, 2) & "." & Microsoft.VisualBasic.Right(tbBis.Text, 2)
         End If
 
         tbBis.BackColor = Color.White
-        If Not (Date.TryParse(tbBis.Text, OuptutDate)) Then
+        If Not (Date.TryParse(tbBis.Text, OutputDate)) Then
             tbBis.Text = ""
             tbBis.BackColor = Color.Red
             tbBis.Focus()
@@ -75,8 +75,8 @@ Public Class Auszug
 
     Private Sub btDrucken_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btDrucken.Click
         ' Enter reaches this button without leaving a date box, so both are formatted here too.
-        TextBox1_TextChanged(tbVom, e)
-        TextBox2_TextChanged(tbBis, e)
+        tbVom_Leave(tbVom, e)
+        tbBis_Leave(tbBis, e)
 
         ' Cancel prints nothing. Otherwise the chosen printer is copied to pd1.
         If Drucker.ShowDialog = Windows.Forms.DialogResult.Cancel Then
@@ -336,7 +336,7 @@ Public Class Auszug
     ''' Both radio buttons share one container, so choosing rbAM unchecks rbVM and lands here too.
     ''' That path fills in the current month.
     ''' </summary>
-    Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbVM.CheckedChanged
+    Private Sub rbVM_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbVM.CheckedChanged
         Dim Monat As Integer = Month(Now())
         Dim Jahr As Integer = Year(Now())
         If rbVM.Checked = True Then
