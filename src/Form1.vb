@@ -451,7 +451,7 @@ Public Class Form1
         tbWer.Focus()
     End Sub
 
-    Private Sub btDrucken_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles QuittungToolStripMenuItem.Click
+    Private Sub QuittungToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles QuittungToolStripMenuItem.Click
         If Drucker.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
             Exit Sub
         End If
@@ -534,7 +534,7 @@ Public Class Form1
     End Sub
 
     ' neue Anzeige
-    Private Sub Label7_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label7.DoubleClick, Label7.MouseClick
+    Private Sub Label7_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label7.DoubleClick, Label7.MouseClick
         ' Month and Year convert the text to a date. An empty field, left by an invalid date, counts
         ' as today, as on leaving it.
         If tbAnzeigeab.Text = "" Then tbAnzeigeab.Text = FormatDateTime(Now, DateFormat.ShortDate)
@@ -564,7 +564,7 @@ Public Class Form1
 
 
     ' neue Anzeige
-    Private Sub Label7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label7.DoubleClick
+    Private Sub Label7_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label7.DoubleClick
         ' Double-click returns the view to the first of the current month.
         Dim wM As Integer = Month(Now)
         Dim wY As Integer = Year(Now)
