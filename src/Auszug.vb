@@ -113,7 +113,7 @@ Public Class Auszug
         Dim bottomMargin As Single
         Dim textLine As Integer
         Dim TextPos As Integer
-        Dim Headline As Integer
+        Dim BelegPos As Integer
         Dim Bpen As Pen
         Dim TopLine As Single
         Dim margins As Printing.Margins
@@ -124,7 +124,7 @@ Public Class Auszug
         Dim SumEin As Decimal
         Dim SumAus As Decimal
         Dim i As Integer
-        Dim wName As String
+        Dim wNaechsterKey As String
         Dim wWidth As Integer
         Dim wSize As SizeF
         Dim LinesPerPage As Single
@@ -157,7 +157,7 @@ Public Class Auszug
         LinesPerPage = 0
         TopLine = 0
         textLine = 0
-        wName = Nothing
+        wNaechsterKey = Nothing
 
 
         Bpen = New Pen(Color.Black, 1)
@@ -190,12 +190,12 @@ Public Class Auszug
         'Positions of columns
         TextPos = 130
         ' Beleg, Ein, Aus and Saldo are right-aligned by subtracting the measured text width from
-        ' these x positions. Konto starts at Line.
-        Headline = 490
-        Dim Line As Integer = 500
-        Dim Line0 As Integer = 635
-        Dim Line1 As Integer = 710
-        Dim Line2 As Integer = 785
+        ' these x positions. Konto starts at KontoPos.
+        BelegPos = 490
+        Dim KontoPos As Integer = 500
+        Dim EinPos As Integer = 635
+        Dim AusPos As Integer = 710
+        Dim SaldoPos As Integer = 785
 
 
         ev.Graphics.DrawString("Datum", fText, Brushes.Black, leftMargin, topMargin + 50)
@@ -204,21 +204,21 @@ Public Class Auszug
 
         wSize = ev.Graphics.MeasureString("Beleg", fText)
         wWidth = wSize.Width
-        ev.Graphics.DrawString("Beleg", fText, Brushes.Black, Headline - wWidth, topMargin + 50)
+        ev.Graphics.DrawString("Beleg", fText, Brushes.Black, BelegPos - wWidth, topMargin + 50)
 
-        ev.Graphics.DrawString("Konto", fText, Brushes.Black, Line, topMargin + 50)
+        ev.Graphics.DrawString("Konto", fText, Brushes.Black, KontoPos, topMargin + 50)
 
         wSize = ev.Graphics.MeasureString("Ein", fText)
         wWidth = wSize.Width
-        ev.Graphics.DrawString("Ein", fText, Brushes.Black, Line0 - wWidth, topMargin + 50)
+        ev.Graphics.DrawString("Ein", fText, Brushes.Black, EinPos - wWidth, topMargin + 50)
 
         wSize = ev.Graphics.MeasureString("Aus", fText)
         wWidth = wSize.Width
-        ev.Graphics.DrawString("Aus", fText, Brushes.Black, Line1 - wWidth, topMargin + 50)
+        ev.Graphics.DrawString("Aus", fText, Brushes.Black, AusPos - wWidth, topMargin + 50)
 
         wSize = ev.Graphics.MeasureString("Saldo", fText)
         wWidth = wSize.Width
-        ev.Graphics.DrawString("Saldo", fText, Brushes.Black, Line2 - wWidth, topMargin + 50)
+        ev.Graphics.DrawString("Saldo", fText, Brushes.Black, SaldoPos - wWidth, topMargin + 50)
 
         ev.Graphics.DrawLine(Bpen, leftMargin, TopLine + 98, 800, TopLine + 98)
 
@@ -245,7 +245,7 @@ Public Class Auszug
 
                 wSize = ev.Graphics.MeasureString(Format(SaldoValue, "#,##0.00"), fText)
                 wWidth = wSize.Width
-                ev.Graphics.DrawString(Format(SaldoValue, "#,##0.00"), fText, Brushes.Black, Line2 - wWidth, TopLine)
+                ev.Graphics.DrawString(Format(SaldoValue, "#,##0.00"), fText, Brushes.Black, SaldoPos - wWidth, TopLine)
                 i = 2
 
                 textLine = textLine + 1
@@ -276,7 +276,7 @@ Public Class Auszug
                     TopLine = topMargin + textLine * (fText.GetHeight(ev.Graphics) + 2)
                     ' A row that does not fit above the bottom margin starts the next page.
                     If TopLine + fText.GetHeight(ev.Graphics) > marginBounds.Bottom Then
-                        wName = rdr.GetValue(0)
+                        wNaechsterKey = rdr.GetValue(0)
                         Exit While
                     End If
                     wLetzterKey = rdr.GetValue(0)
@@ -289,23 +289,23 @@ Public Class Auszug
                     wSize = ev.Graphics.MeasureString(rdr.GetValue(4), fText)
                     wWidth = wSize.Width
 
-                    ev.Graphics.DrawString(rdr.GetValue(4), fText, Brushes.Black, Headline - wWidth, TopLine)
-                    ev.Graphics.DrawString(rdr.GetValue(5), fText, Brushes.Black, Line, TopLine)
+                    ev.Graphics.DrawString(rdr.GetValue(4), fText, Brushes.Black, BelegPos - wWidth, TopLine)
+                    ev.Graphics.DrawString(rdr.GetValue(5), fText, Brushes.Black, KontoPos, TopLine)
 
                     wSize = ev.Graphics.MeasureString(Format(Val(rdr.GetValue(6)), "#,##0.00"), fText)
                     wWidth = wSize.Width
 
 
                     If rdr.GetValue(7) = "Ein" Then
-                        ev.Graphics.DrawString(Format(Val(rdr.GetValue(6)), "#,##0.00"), fText, Brushes.Black, Line0 - wWidth, TopLine)
+                        ev.Graphics.DrawString(Format(Val(rdr.GetValue(6)), "#,##0.00"), fText, Brushes.Black, EinPos - wWidth, TopLine)
                     End If
                     If rdr.GetValue(7) = "Aus" Then
-                        ev.Graphics.DrawString(Format(Val(rdr.GetValue(6)), "#,##0.00"), fText, Brushes.Black, Line1 - wWidth, TopLine)
+                        ev.Graphics.DrawString(Format(Val(rdr.GetValue(6)), "#,##0.00"), fText, Brushes.Black, AusPos - wWidth, TopLine)
                     End If
 
                     wSize = ev.Graphics.MeasureString(Format(SaldoValue, "#,##0.00"), fText)
                     wWidth = wSize.Width
-                    ev.Graphics.DrawString(Format(SaldoValue, "#,##0.00"), fText, Brushes.Black, Line2 - wWidth, TopLine)
+                    ev.Graphics.DrawString(Format(SaldoValue, "#,##0.00"), fText, Brushes.Black, SaldoPos - wWidth, TopLine)
                 End If
             End If
 
@@ -315,8 +315,8 @@ Public Class Auszug
             g.Dispose()
         Next
 
-        ' wName holds the first row that did not fit, so another page follows.
-        If Not wName Is Nothing Then
+        ' wNaechsterKey holds the key of the first row that did not fit, so another page follows.
+        If Not wNaechsterKey Is Nothing Then
             ev.HasMorePages = True
         Else
             ev.HasMorePages = False

@@ -157,7 +157,7 @@ Public Class FStat
 
         Dim xCount As Single = 0
         Dim YCount As Single = 0 'Absolute Y Position der aktuellen Zeile
-        Dim q As String = Nothing
+        Dim wNaechsterKey As String = Nothing
         Dim i As Integer = 0
         Dim p As New Pen(Color.Black, 1.0F)
         Dim XText As Single
@@ -183,30 +183,30 @@ Public Class FStat
         ev.Graphics.DrawString("Datum: " + FormatDateTime(Now, DateFormat.ShortDate), fontText, Brushes.Black, 650, tMargin)
         ev.Graphics.DrawString(Form1.wZusatz, midFontFett, Brushes.Black, lMargin, tMargin + 20)
 
-        Dim posX As Integer = 130
+        Dim textX As Integer = 130
         Dim belegX As Integer = 490
-        Dim soll As Integer = 500
-        Dim haben As Integer = 635
-        Dim saldo As Integer = 710
-        Dim rechts As Integer = 785
+        Dim kontoX As Integer = 500
+        Dim einX As Integer = 635
+        Dim ausX As Integer = 710
+        Dim saldoX As Integer = 785
 
         ev.Graphics.DrawString("Datum", fontText, Brushes.Black, lMargin, tMargin + 50)
-        ev.Graphics.DrawString("Text", fontText, Brushes.Black, posX, tMargin + 50)
+        ev.Graphics.DrawString("Text", fontText, Brushes.Black, textX, tMargin + 50)
 
         Dim swidth As SizeF = ev.Graphics.MeasureString("Beleg", fontText)
         txtWidth = swidth.Width
         ev.Graphics.DrawString("Beleg", fontText, Brushes.Black, (belegX - txtWidth), tMargin + 50)
 
-        ev.Graphics.DrawString("Konto", fontText, Brushes.Black, soll, tMargin + 50)
+        ev.Graphics.DrawString("Konto", fontText, Brushes.Black, kontoX, tMargin + 50)
         swidth = ev.Graphics.MeasureString("Ein", fontText)
         txtWidth = swidth.Width
-        ev.Graphics.DrawString("Ein", fontText, Brushes.Black, (haben - txtWidth), tMargin + 50)
+        ev.Graphics.DrawString("Ein", fontText, Brushes.Black, (einX - txtWidth), tMargin + 50)
         swidth = ev.Graphics.MeasureString("Aus", fontText)
         txtWidth = swidth.Width
-        ev.Graphics.DrawString("Aus", fontText, Brushes.Black, (saldo - txtWidth), tMargin + 50)
+        ev.Graphics.DrawString("Aus", fontText, Brushes.Black, (ausX - txtWidth), tMargin + 50)
         swidth = ev.Graphics.MeasureString("Saldo", fontText)
         txtWidth = swidth.Width
-        ev.Graphics.DrawString("Saldo", fontText, Brushes.Black, (rechts - txtWidth), tMargin + 50)
+        ev.Graphics.DrawString("Saldo", fontText, Brushes.Black, (saldoX - txtWidth), tMargin + 50)
         '----------Ende Überschrift
 
         ev.Graphics.DrawLine(p, lMargin, YCount + 98, 800, YCount + 98)
@@ -319,12 +319,12 @@ Public Class FStat
                 ' A row that leaves no room for the totals line above the bottom margin starts the
                 ' next page.
                 If YCount + 2 * (fontText.GetHeight(ev.Graphics) + 2) > ev.MarginBounds.Bottom Then
-                    q = rdr.GetValue(0)
+                    wNaechsterKey = rdr.GetValue(0)
                     Exit Do
                 End If
                 wLetzterKey = rdr.GetValue(0)
                 ev.Graphics.DrawString(rdr.GetValue(1), fontText, Brushes.Black, lMargin, YCount)
-                ev.Graphics.DrawString(rdr.GetValue(2) & " " & rdr.GetValue(3), fontText, Brushes.Black, posX, YCount)
+                ev.Graphics.DrawString(rdr.GetValue(2) & " " & rdr.GetValue(3), fontText, Brushes.Black, textX, YCount)
 
                 ' Right-aligned columns: x = column's right edge minus measured text width. Beleg
                 ' ends at 490, Ein at 635, Aus at 710 and the balance at 785.
@@ -332,41 +332,41 @@ Public Class FStat
                 txtWidth = swidth.Width
                 ev.Graphics.DrawString(rdr.GetValue(4), fontText, Brushes.Black, (belegX - txtWidth), YCount)
 
-                ev.Graphics.DrawString(rdr.GetValue(5), fontText, Brushes.Black, soll, YCount)
+                ev.Graphics.DrawString(rdr.GetValue(5), fontText, Brushes.Black, kontoX, YCount)
                 swidth = ev.Graphics.MeasureString(Format(Val(rdr.GetValue(6)), "#,##0.00"), fontText)
                 txtWidth = swidth.Width
                 If rdr.GetValue(7) = "Ein" Then
-                    ev.Graphics.DrawString(Format(Val(rdr.GetValue(6)), "#,##0.00"), fontText, Brushes.Black, (haben - txtWidth), YCount)
+                    ev.Graphics.DrawString(Format(Val(rdr.GetValue(6)), "#,##0.00"), fontText, Brushes.Black, (einX - txtWidth), YCount)
                 End If
                 If rdr.GetValue(7) = "Aus" Then
-                    ev.Graphics.DrawString(Format(Val(rdr.GetValue(6)), "#,##0.00"), fontText, Brushes.Black, (saldo - txtWidth), YCount)
+                    ev.Graphics.DrawString(Format(Val(rdr.GetValue(6)), "#,##0.00"), fontText, Brushes.Black, (ausX - txtWidth), YCount)
                 End If
 
                 swidth = ev.Graphics.MeasureString(Format(wSaldo, "#,##0.00"), fontText)
 
                 txtWidth = swidth.Width
-                ev.Graphics.DrawString(Format(wSaldo, "#,##0.00"), fontText, Brushes.Black, (rechts - txtWidth), YCount)
+                ev.Graphics.DrawString(Format(wSaldo, "#,##0.00"), fontText, Brushes.Black, (saldoX - txtWidth), YCount)
             End If
         Loop
         rdr.Close()
         ' The totals line follows the last row, under the Ein and Aus columns, on the last page.
-        If q Is Nothing Then
+        If wNaechsterKey Is Nothing Then
             i += 1
             YCount = tMargin + i * (fontText.GetHeight(ev.Graphics) + 2)
             swidth = ev.Graphics.MeasureString(Format(wSEin, "#,##0.00"), fontText)
             txtWidth = swidth.Width
-            ev.Graphics.DrawString(Format(wSEin, "#,##0.00"), fontText, Brushes.Black, (haben - txtWidth), YCount)
+            ev.Graphics.DrawString(Format(wSEin, "#,##0.00"), fontText, Brushes.Black, (einX - txtWidth), YCount)
 
             swidth = ev.Graphics.MeasureString(Format(wSAus, "#,##0.00"), fontText)
             txtWidth = swidth.Width
-            ev.Graphics.DrawString(Format(wSAus, "#,##0.00"), fontText, Brushes.Black, (saldo - txtWidth), YCount)
+            ev.Graphics.DrawString(Format(wSAus, "#,##0.00"), fontText, Brushes.Black, (ausX - txtWidth), YCount)
         End If
         For Each g As IDisposable In New IDisposable() {smallFont, fontText, fontTextFett, midFont, midFontFett, titleFont, fontSub, p}
             g.Dispose()
         Next
 
-        ' q holds the first row that did not fit, so another page follows.
-        If Not q Is Nothing Then
+        ' wNaechsterKey holds the key of the first row that did not fit, so another page follows.
+        If Not wNaechsterKey Is Nothing Then
             ev.HasMorePages = True
         Else
             ev.HasMorePages = False
