@@ -1,15 +1,10 @@
-Imports System.Data
-Imports System.Data.SqlClient
 Imports System.Data.SqlServerCe
-Imports System.Data.OleDb
-Imports System.Drawing.Printing
 
 Public Class Auszug
     Dim SQLDB As String = "Data Source=Kasse.sdf"
-    Dim engine As New SqlCeEngine(SQLDB)
     Dim Vrb As New SqlCeConnection(SQLDB)
     Dim Bf As SqlCeCommand = Vrb.CreateCommand
-    Dim rdr As SqlServerCe.SqlCeDataReader
+    Dim rdr As SqlCeDataReader
     ' Key of the last row printed on an earlier page of the same print job.
     Dim wLetzterKey As String = ""
 
@@ -100,10 +95,6 @@ Public Class Auszug
         ' smaller type; the rule under the header then sits higher and shorter. Mono hands the
         ' next page the same Graphics, so the scale is set anew rather than added.
         If Type.GetType("Mono.Runtime") IsNot Nothing Then ev.Graphics.ResetTransform() : ev.Graphics.ScaleTransform(0.72F, 0.72F)
-        Dim fontTitle As Font
-        Dim fontBold As Font
-        Dim fontItalic As Font
-        Dim fNormal As Font
         Dim fHeadBold As Font
         Dim fText As Font
         Dim fHead As Font
@@ -119,7 +110,6 @@ Public Class Auszug
         Dim margins As Printing.Margins
         Dim DateFrom As String
         Dim DateUntil As String
-        Dim OldBname As String
         Dim SaldoValue As Decimal
         Dim SumEin As Decimal
         Dim SumAus As Decimal
@@ -127,7 +117,6 @@ Public Class Auszug
         Dim wNaechsterKey As String
         Dim wWidth As Integer
         Dim wSize As SizeF
-        Dim LinesPerPage As Single
 
         ' The connection and command are form fields reused on each print, so the connection is
         ' opened only when closed.
@@ -143,7 +132,6 @@ Public Class Auszug
         DateFrom = Microsoft.VisualBasic.Right(tbVom.Text, 4) & Mid(tbVom.Text, 4, 2) & Microsoft.VisualBasic.Left(tbVom.Text, 2)
         DateUntil = Microsoft.VisualBasic.Right(tbBis.Text, 4) & Mid(tbBis.Text, 4, 2) & Microsoft.VisualBasic.Left(tbBis.Text, 2)
 
-        OldBname = ""
         SaldoValue = 0
         SumEin = 0
         SumAus = 0
@@ -154,7 +142,6 @@ Public Class Auszug
         bottomMargin = 28
         margins = New Printing.Margins(leftMargin, rightMargin, topMargin, bottomMargin)
         pd1.DefaultPageSettings.Margins = margins
-        LinesPerPage = 0
         TopLine = 0
         textLine = 0
         wNaechsterKey = Nothing
@@ -166,20 +153,13 @@ Public Class Auszug
 
         Dim FONTFACE As String = "Arial"
 
-        fNormal = New Font(FONTFACE, 8)
         fText = New Font(FONTFACE, 10)
-        fontBold = New Font(FONTFACE, 10, FontStyle.Bold)
         fHead = New Font(FONTFACE, 12)
         fHeadBold = New Font(FONTFACE, 12, FontStyle.Bold)
-        fontTitle = New Font(FONTFACE, 19, FontStyle.Bold Or FontStyle.Italic)
-        fontItalic = New Font(FONTFACE, 10, FontStyle.Italic)
 
 
-        ' Calculate the number of lines per page.
         Dim marginBounds As Rectangle
         marginBounds = ev.MarginBounds
-
-        LinesPerPage = marginBounds.Height + 50.0F / fText.GetHeight(ev.Graphics)
 
         ' Draw Headline
         ev.Graphics.DrawString(Form1.wName, fHeadBold, Brushes.Black, leftMargin, topMargin)
@@ -230,10 +210,9 @@ Public Class Auszug
             If rdr.GetValue(0) >= DateFrom And i = 0 Then
                 i = 1
             End If
-            ' OldBname is only ever "", so this block runs just once, on the first page. It runs
-            ' before the first in-range amount is added, so SaldoValue holds the sum of all earlier
-            ' bookings.
-            If i = 1 And OldBname = "" And wLetzterKey = "" Then
+            ' This block runs once, on the first page, before the first in-range amount is added, so
+            ' SaldoValue holds the sum of all earlier bookings.
+            If i = 1 And wLetzterKey = "" Then
 
 
                 textLine = textLine + 1
@@ -311,7 +290,7 @@ Public Class Auszug
 
         End While
         rdr.Close()
-        For Each g As IDisposable In New IDisposable() {fNormal, fText, fontBold, fHead, fHeadBold, fontTitle, fontItalic, Bpen}
+        For Each g As IDisposable In New IDisposable() {fText, fHead, fHeadBold, Bpen}
             g.Dispose()
         Next
 

@@ -7,14 +7,12 @@ Imports System.Data.SqlServerCe
 ''' </summary>
 Public Class FStat
     Dim SQLDB As String = "Data Source=Kasse.sdf"
-    Dim engine As New System.Data.SqlServerCe.SqlCeEngine(SQLDB)
     Dim Vrb As New SqlCeConnection(SQLDB)
     Dim Bf As SqlCeCommand = Vrb.CreateCommand()
     Dim rdr As SqlCeDataReader
     ' Key of the last row printed on an earlier page of the same print job.
     Dim wLetzterKey As String = ""
 
-    Dim wKey As String = ""
     Dim wLicOK As Boolean = True
     Public wName As String = ""
     Public wZusatz As String = ""
@@ -129,16 +127,12 @@ Public Class FStat
         End If
         Bf.CommandText = "Select * from Buchung order by BKey"
         rdr = Bf.ExecuteReader()
-        Dim nr As Integer = 0
         Dim cMargins As Printing.Margins
         ' Turns "DD.MM.YYYY" into "YYYYMMDD" by position, so it compares as text in date order. An
         ' empty box gives "", which means no limit.
         Dim wDatumV As String = Microsoft.VisualBasic.Right(tbvDatum.Text, 4) + Mid(tbvDatum.Text, 4, 2) + Microsoft.VisualBasic.Left(tbvDatum.Text, 2)
         Dim wDatumB As String = Microsoft.VisualBasic.Right(tbbDatum.Text, 4) + Mid(tbbDatum.Text, 4, 2) + Microsoft.VisualBasic.Left(tbbDatum.Text, 2)
-        Dim wWas As String = ""
         Dim wSaldo As Decimal = 0
-        Dim wEin As Decimal = 0
-        Dim wAus As Decimal = 0
         Dim wSEin As Decimal = 0
         Dim wSAus As Decimal = 0
         Dim tMargin As Single
@@ -155,25 +149,16 @@ Public Class FStat
         ' -------- Ende Seiteneinstellungen
 
 
-        Dim xCount As Single = 0
         Dim YCount As Single = 0 'Absolute Y Position der aktuellen Zeile
         Dim wNaechsterKey As String = Nothing
         Dim i As Integer = 0
         Dim p As New Pen(Color.Black, 1.0F)
-        Dim XText As Single
         Dim txtWidth As Integer = 0
         Dim cTextFont As String = "Arial"
 
-        Dim smallFont As Font = New Font(cTextFont, 8)
         Dim fontText As Font = New Font(cTextFont, 10)
-        Dim fontTextFett As Font = New Font(cTextFont, 10, FontStyle.Bold)
         Dim midFont As Font = New Font(cTextFont, 12)
         Dim midFontFett As Font = New Font(cTextFont, 12, FontStyle.Bold)
-        Dim titleFont As Font = New Font(cTextFont, 19, FontStyle.Bold Or FontStyle.Italic)
-        Dim fontSub As Font = New Font(cTextFont, 10, FontStyle.Italic)
-
-        ' xCount is not read after this line.
-        xCount = ev.MarginBounds.Height + 50 / fontText.GetHeight(ev.Graphics)
 
         ' -------- Ende Seiteneinstellungen
 
@@ -302,15 +287,11 @@ Public Class FStat
                 ' Ein 100 then Aus 30 prints balances 100 and 70, with totals Ein 100 and Aus 30.
                 If rdr.GetValue(7) = "Ein" Then
                     wSaldo = wSaldo + rdr.GetValue(6)
-                    wEin = rdr.GetValue(6)
                     wSEin = wSEin + rdr.GetValue(6)
-                    wAus = 0
                 End If
                 If rdr.GetValue(7) = "Aus" Then
                     wSaldo = wSaldo - rdr.GetValue(6)
                     wSAus = wSAus + rdr.GetValue(6)
-                    wEin = 0
-                    wAus = rdr.GetValue(6)
                 End If
                 ' Rows printed on an earlier page count for the balance and the totals only.
                 If rdr.GetValue(0) <= wLetzterKey Then Continue Do
@@ -361,7 +342,7 @@ Public Class FStat
             txtWidth = swidth.Width
             ev.Graphics.DrawString(Format(wSAus, "#,##0.00"), fontText, Brushes.Black, (ausX - txtWidth), YCount)
         End If
-        For Each g As IDisposable In New IDisposable() {smallFont, fontText, fontTextFett, midFont, midFontFett, titleFont, fontSub, p}
+        For Each g As IDisposable In New IDisposable() {fontText, midFont, midFontFett, p}
             g.Dispose()
         Next
 
@@ -405,7 +386,6 @@ Public Class FStat
     Private Sub btExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btExcel.Click
         Dim wDatumV As String = Microsoft.VisualBasic.Right(tbvDatum.Text, 4) + Mid(tbvDatum.Text, 4, 2) + Microsoft.VisualBasic.Left(tbvDatum.Text, 2)
         Dim wDatumB As String = Microsoft.VisualBasic.Right(tbbDatum.Text, 4) + Mid(tbbDatum.Text, 4, 2) + Microsoft.VisualBasic.Left(tbbDatum.Text, 2)
-        Dim wWas As String = ""
         Dim wSaldo As Decimal = 0
         Dim wEin As Decimal = 0
         Dim wAus As Decimal = 0

@@ -181,7 +181,6 @@ Public Class Form1
         Dim Zaehler As Integer = 0
         Dim wEin As Decimal = 0
         Dim wAus As Decimal = 0
-        Dim tempstring As String = ""                  ' für Total (debugging)
 
         'Listview Formatieren
         Dim itm As ListViewItem                 'Einzelne Items in der Liste
@@ -213,7 +212,6 @@ Public Class Form1
             ' whose date prefix equals FromKey sorts after it, so the start day itself is shown.
             If rdr.GetValue(0) >= FromKey Then Anzeigen = True
             Zaehler += 1
-            tempstring = tempstring & rdr.GetValue(0)   ' debugging
             ' The carry-forward row goes in before the current row's amount is added, so it shows
             ' only the balance of the entries hidden before the start date. It is skipped when the
             ' first shown entry is also the first record.
@@ -462,11 +460,6 @@ Public Class Form1
 
     Private Sub pd1_PrintPage(ByVal sender As Object, _
                               ByVal ev As System.Drawing.Printing.PrintPageEventArgs) Handles pd1.PrintPage
-        Dim txt As String = ""
-        Dim s As Decimal = 0
-        Dim e As Decimal = 0
-        Dim a As Decimal = 0
-
         Dim marginLeft As Single = 56
         Dim marginTop As Single = 56
         Dim marginRight As Single = 28
@@ -476,32 +469,14 @@ Public Class Form1
           marginLeft, marginTop, marginRight, marginBottom)
         pd1.DefaultPageSettings.Margins = m
 
-        Dim linesPerPage As Single = 0 'new our value
-        Dim count As Single = 0 'new our value
-        Dim yPoint As Integer = 0 'new the vertical value
-
         Dim lines As String
         lines = Nothing
 
-        Dim Pen As New Pen(Color.Black, 1) 'our pen to draw the table lines with
-
-        Dim StringPos As Integer = 0 'the First Position for our String, It's the place were we will continue the print next page
-
         Dim FontName As String = "Arial"
 
-        Dim setfont As New Font(FontName, 8)
         Dim fnt As New Font(FontName, 10)
-        Dim fontbold As New Font(FontName, 10, FontStyle.Bold)
         Dim fnt2 As New Font(FontName, 12)
         Dim fontbold2 As New Font(FontName, 12, FontStyle.Bold)
-        Dim fontbold3 As New Font(FontName, 19, FontStyle.Bold _
-                              Or FontStyle.Italic)
-        Dim fontita As New Font(FontName, 10, FontStyle.Italic)
-
-
-        'Here we calculate the lines per page based on the MarginBounds
-        linesPerPage = ev.MarginBounds.Height + 50 _
-                       / fnt.GetHeight(ev.Graphics)
 
         ev.Graphics.DrawString(wName, fontbold2, Brushes.Black, marginLeft, marginRight) ' Name
         ev.Graphics.DrawString(wZusatz, fontbold2, Brushes.Black, marginLeft, 50) ' Zusatz
@@ -515,7 +490,7 @@ Public Class Form1
         ev.Graphics.DrawString("Datum: " + tbDatum.Text, fnt, Brushes.Black, marginLeft, 300)
         ev.Graphics.DrawString("Unterschrift: ", fnt, Brushes.Black, marginLeft, 350)
         ev.Graphics.DrawLine(Pens.Black, 140, 365, 400, 365)
-        For Each g As IDisposable In New IDisposable() {setfont, fnt, fontbold, fnt2, fontbold2, fontbold3, fontita, Pen}
+        For Each g As IDisposable In New IDisposable() {fnt, fnt2, fontbold2}
             g.Dispose()
         Next
         If Not (lines Is Nothing) Then ' if more lines print another page
