@@ -352,7 +352,7 @@ Public Class FStat
         Else
             ev.HasMorePages = False
         End If
-        ' The form closes after one print run.
+        ' The form closes once the last page has been handed to the printer.
         If Not ev.HasMorePages Then Me.Close()
     End Sub
 

@@ -58,10 +58,9 @@ Public Class Form1Tests
         Assert.Equal("01" & Format(Now.AddMonths(-2), ".MM.yyyy"), f.tbAnzeigeab.Text)
         Assert.Equal(3, f.lv.Items.Count)
 
-        For i As Integer = 1 To 2
+        For i As Integer = 1 To 3
             Löse(f.Label7, "MouseClick", New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
         Next
-        Löse(f.Label7, "MouseClick", New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
         Dim Nm As String = "01" & Format(Now.AddMonths(1), ".MM.yyyy")
         Assert.Equal({Nm & "|Saldovortrag|||||120.00|"}, Zeilen(f))
 
